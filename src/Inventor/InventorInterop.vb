@@ -145,10 +145,11 @@ Public Interface AssemblyDocument
     Property FullFileName() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
 
     ''' <summary>
-    ''' Leaving out SaveDependents passes True. DocumentsToSave is marshalled as a VARIANT.
+    ''' Leaving out SaveDependents passes True. DocumentsToSave is marshalled as a VARIANT and passes
+    ''' Nothing when left out.
     ''' </summary>
     <System.Runtime.InteropServices.DispId(50332262)> _
-    Sub Save2(<System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.Optional(), System.Runtime.InteropServices.DefaultParameterValue(True)> ByVal SaveDependents As Boolean, <System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.Optional(), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.[Struct])> ByVal DocumentsToSave As Object)
+    Sub Save2(<System.Runtime.InteropServices.[In]()> Optional ByVal SaveDependents As Boolean = True, <System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.[Struct])> Optional ByVal DocumentsToSave As Object = Nothing)
 
     <System.Runtime.InteropServices.DispId(50332206)> _
     Sub Update()
@@ -249,6 +250,243 @@ Public Interface DesignProjectManager
     <System.Runtime.InteropServices.DispId(50401026)> _
     ReadOnly Property ActiveDesignProject() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> DesignProject
 
+End Interface
+
+Public Enum ObjectTypeEnum
+    kApplicationObject = 50331904
+    kDocumentObject = 50332160
+    kApprenticeServerDocumentObject = 50340736
+    kApprenticeServerObject = 50341120
+    kDesignProjectObject = 50379008
+    kDesignProjectManagerObject = 50401024
+End Enum
+
+Public Enum DocumentTypeEnum
+    kUnknownDocumentObject = 12289
+    kPartDocumentObject = 12290
+    kAssemblyDocumentObject = 12291
+    kDrawingDocumentObject = 12292
+End Enum
+
+Public Enum WindowsSizeEnum
+    kNormalWindow = 32513
+    kMaximize = 32514
+    kMinimize = 32515
+End Enum
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("70109AA1-63C1-11D2-B78B-0060B0EC020B")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface _Document
+    <System.Runtime.InteropServices.DispId(50332162)> _
+    ReadOnly Property FullFileName() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+
+    <System.Runtime.InteropServices.DispId(50332242)> _
+    ReadOnly Property AllReferencedDocuments() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> DocumentsEnumerator
+End Interface
+
+''' <summary>
+''' The coclass interface: same IID as _Document, which it extends without members of its own.
+''' </summary>
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("70109AA1-63C1-11D2-B78B-0060B0EC020B")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface Document
+    Inherits _Document
+End Interface
+
+''' <summary>
+''' No source gives the DispId of Count; 2130706438 is the one every collection in this file uses.
+''' </summary>
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("ACE59077-7778-11D4-8DD8-0010B541CAA8")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface DocumentsEnumerator
+    <System.Runtime.InteropServices.DispId(2130706438)> _
+    ReadOnly Property Count() As Integer
+End Interface
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("70109AA2-63C1-11D2-B78B-0060B0EC020B")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface Documents
+    ' Methods
+    <System.Runtime.InteropServices.DispId(50332418)> _
+    Function Open(<System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> ByVal FullDocumentName As String, <System.Runtime.InteropServices.[In]()> Optional ByVal OpenVisible As Boolean = True) As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> Document
+
+    <System.Runtime.InteropServices.DispId(50332419)> _
+    Function OpenWithOptions(<System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> ByVal FullDocumentName As String, <System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> ByVal Options As NameValueMap, <System.Runtime.InteropServices.[In]()> Optional ByVal OpenVisible As Boolean = True) As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> Document
+
+    <System.Runtime.InteropServices.DispId(50332420)> _
+    Sub CloseAll(<System.Runtime.InteropServices.[In]()> Optional ByVal UnreferencedOnly As Boolean = False)
+End Interface
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("29F0D463-C114-11D2-B77F-0060B0F159EF")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface PartDocument
+End Interface
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("29F0D467-C114-11D2-B77F-0060B0F159EF")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface DrawingDocument
+End Interface
+
+''' <summary>
+''' Occurrences are read through ComponentDefinition, so no member is declared here.
+''' </summary>
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("AA044AA1-D685-11D3-B7A0-0060B0F159EF")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface AssemblyComponentDefinition
+End Interface
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("D755CFCA-9E02-4A08-AFE8-7178E818C763")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface DocumentDescriptor
+    <System.Runtime.InteropServices.DispId(50407938)> _
+    ReadOnly Property FullDocumentName() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+
+    <System.Runtime.InteropServices.DispId(50407941)> _
+    ReadOnly Property ReferencedFileDescriptor() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> FileDescriptor
+End Interface
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("67CF708B-CA38-419D-8016-19CEAA5FBB7D")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface FileDescriptor
+    <System.Runtime.InteropServices.DispId(50407681)> _
+    ReadOnly Property FullFileName() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+End Interface
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("0BF73FD9-1253-11D3-B789-0060B0F159EF")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface FileLocations
+    <System.Runtime.InteropServices.DispId(50339585)> _
+    Property Workspace() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+
+    <System.Runtime.InteropServices.DispId(50339599)> _
+    Property FileLocationsFile() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+End Interface
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("B00506C6-BEB7-47F6-8B1B-A5CB5DCD09B3")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface FileManager
+End Interface
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("6BA435D7-BBD6-11D4-8DE6-0010B541CAA8")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface TransientObjects
+    <System.Runtime.InteropServices.DispId(50350339)> _
+    Function CreateNameValueMap() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> NameValueMap
+End Interface
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("6BA435DD-BBD6-11D4-8DE6-0010B541CAA8")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface NameValueMap
+    <System.Runtime.InteropServices.DispId(50351105)> _
+    Sub Add(<System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> ByVal Name As String, <System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.[Struct])> ByVal Value As Object)
+End Interface
+
+''' <summary>
+''' For Each walks the property sets through the DispId -4 enumerator, as with the other collections.
+''' </summary>
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("73F35CC8-ED6E-11D2-B785-0060B0F159EF")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface PropertySets
+    Inherits IEnumerable
+    ' Methods
+    <System.Runtime.InteropServices.DispId(50338308)> _
+    Sub FlushToFile()
+
+    <System.Runtime.InteropServices.DispId(-4)> _
+    Function GetEnumerator() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.CustomMarshaler, MarshalType:="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")> IEnumerator
+End Interface
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("73F35CC7-ED6E-11D2-B785-0060B0F159EF")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface PropertySet
+    Inherits IEnumerable
+    <System.Runtime.InteropServices.DispId(50338570)> _
+    ReadOnly Property Name() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+
+    ' Methods
+    <System.Runtime.InteropServices.DispId(-4)> _
+    Function GetEnumerator() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.CustomMarshaler, MarshalType:="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")> IEnumerator
+End Interface
+
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("73F35CC9-ED6E-11D2-B785-0060B0F159EF")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface [Property]
+    <System.Runtime.InteropServices.DispId(50339078)> _
+    ReadOnly Property DisplayName() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+
+    <System.Runtime.InteropServices.DispId(50339075)> _
+    Property Value() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.[Struct])> Object
+End Interface
+
+''' <summary>
+''' Declared with the IID of the default interface ApprenticeServer. The coclass CLSID is the
+''' program's Apprentice_Type and its ProgId is "Inventor.ApprenticeServer".
+''' </summary>
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("C343ED82-A129-11D3-B799-0060B0F159EF")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface ApprenticeServerComponent
+    <System.Runtime.InteropServices.DispId(50341125)> _
+    ReadOnly Property FileLocations() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> FileLocations
+
+    <System.Runtime.InteropServices.DispId(50341126)> _
+    ReadOnly Property FileSaveAs() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> FileSaveAs
+
+    ' Methods
+    <System.Runtime.InteropServices.DispId(50341122)> _
+    Function Open(<System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> ByVal FullDocumentName As String) As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)> ApprenticeServerDocument
+
+    <System.Runtime.InteropServices.DispId(50341124)> _
+    Sub Close()
+End Interface
+
+''' <summary>
+''' Queued files are written by ExecuteSaveAs. Document is the ApprenticeServerDocument, passed as
+''' IUnknown.
+''' </summary>
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("9CAF98A3-33EA-11D3-B78F-0060B0F159EF")> _
+<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface FileSaveAs
+    <System.Runtime.InteropServices.DispId(50339335)> _
+    Sub AddFileToSave(<System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IUnknown)> ByVal Document As Object, <System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> ByVal TargetFileName As String)
+
+    <System.Runtime.InteropServices.DispId(50337032)> _
+    Sub ExecuteSaveAs()
 End Interface
 
 End Namespace

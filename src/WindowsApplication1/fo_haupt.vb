@@ -163,7 +163,7 @@ Public Class fo_haupt
             End If
 
             ofd_ivdatei.ShowDialog()
-            dateiauswahl = ofd_ivdatei.FileName
+            dateiauswahl = ofd_ivdatei.FileName.Replace("/", "\")
 
             If dateiauswahl <> "" Then
                 tb_quellpfad.Text = dateiauswahl
@@ -360,7 +360,6 @@ Public Class fo_haupt
         End If
 
         Dim apprentice As Inventor.ApprenticeServerComponent                    'Apprentice-Objekt
-        Dim Apprentice_Type As Guid         'Guid zum start des Apprentice-Objekt
 
         'Progressbar und Kopierstatus aktualisieren
 
@@ -401,8 +400,7 @@ Public Class fo_haupt
 
         Quellpfad = TopQuellPfad.Substring(0, TopQuellPfad.LastIndexOf("\") + 1)
 
-        Apprentice_Type = New Guid("C343ED84-A129-11D3-B799-0060B0F159EF")      '"Inventor Apprentice"
-        apprentice = Activator.CreateInstance(System.Type.GetTypeFromCLSID(Apprentice_Type))    'Instanz erzeugen
+        apprentice = CreateObject("Inventor.ApprenticeServer")                 'Instanz erzeugen
         Dim oLoc As Inventor.FileLocations = apprentice.FileLocations
         ' The Apprentice session resolves paths through the new project file. cb_projektdatei
         ' starts checked and disabled, and command-line runs set it too, so projektname is filled
@@ -571,7 +569,7 @@ Public Class fo_haupt
             End If
             ' And binds tighter than Or. A reference is skipped when only-source-folder is set and
             ' it lies outside arbeitsbereich, or when it matched the exclusion folder above.
-            If cb_nurdateienpfad.Checked = True And arbeitsbereich <> IO.Path.GetDirectoryName(RefDoc.FullFileName) Or in_ausschluesselungsliste = True Then
+            If cb_nurdateienpfad.Checked = True And arbeitsbereich.Replace("/", "\") <> IO.Path.GetDirectoryName(RefDoc.FullFileName).Replace("/", "\") Or in_ausschluesselungsliste = True Then
                 Debug.WriteLine(arbeitsbereich & " RefDoc:" & System.IO.Path.GetDirectoryName(RefDoc.FullFileName))
             Else
 
@@ -984,7 +982,7 @@ Public Class fo_haupt
                     If dateien_ermittelt_variable(i).Contains(".idw") _
                     Or dateien_ermittelt_variable(i).Contains(".ipt") _
                     Or dateien_ermittelt_variable(i).Contains(".iam") Then
-                        strukturkopie(dateien_ermittelt_variable(i))
+                        strukturkopie(dateien_ermittelt_variable(i).Replace("/", "\"))
                     End If
                 End If
             Next
@@ -1153,11 +1151,9 @@ Public Class fo_haupt
 
         Dim apprentice As Inventor.ApprenticeServerComponent                    'Apprentice-Objekt
         Dim oDoc As Inventor.ApprenticeServerDocument
-        Dim Apprentice_Type As Guid         'Guid zum start des Apprentice-Objekt
 
         'Apprentice-Objekt
-        Apprentice_Type = New Guid("C343ED84-A129-11D3-B799-0060B0F159EF")      '"Inventor Apprentice"
-        apprentice = Activator.CreateInstance(System.Type.GetTypeFromCLSID(Apprentice_Type))
+        apprentice = CreateObject("Inventor.ApprenticeServer")
 
 
         Try
@@ -1636,14 +1632,14 @@ Public Class fo_haupt
 
 #Region "Inventoranbindung"
     ''' <summary>
-    ''' Attaches to an already running Inventor and never starts one. The connection state is kept
+    ''' Connects to Inventor through CreateObject("Inventor.Application"). The connection state is kept
     ''' only as the text of tslbl_verbindung, so each True call needs a matching False call.
     ''' SilentOperation suppresses Inventor dialogs while attached.
     ''' </summary>
     Public Sub inventor_verbinden(ByVal verbinden As Boolean)
         If verbinden = True And tslbl_verbindung.Text = "nicht verbunden" Then
             Try
-                oInventorApp = System.Runtime.InteropServices.Marshal.GetActiveObject("Inventor.Application")
+                oInventorApp = CreateObject("Inventor.Application")
                 oInventorApp.SilentOperation = True
                 tslbl_verbindung.Text = "verbunden"
                 If oInventorApp.WindowState = WindowsSizeEnum.kMinimize Then
@@ -1660,7 +1656,7 @@ Public Class fo_haupt
         End If
         If verbinden = False And tslbl_verbindung.Text = "verbunden" Then
             oInventorApp.SilentOperation = False
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oInventorApp)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oInventorApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oInventorApp)
             oInventorApp = Nothing
             tslbl_verbindung.Text = "nicht verbunden"
             Me.Update()
