@@ -71,15 +71,16 @@ Friend Module Driver
 
     ''' <summary>
     ''' Makes a new folder with a small project of stand-in files and returns it:
-    ''' proj\A.idw shows proj\A.iam, which holds Welle twice and a suppressed Schraube from
-    ''' lib\norm; proj\B.idw shows proj\B.iam, which holds Welle.
+    ''' proj\A.idw shows proj\A.iam, which holds Welle twice (as Achse:1 and Achse:2) and a
+    ''' suppressed Schraube from lib\norm (with its drawing); proj\B.idw shows proj\B.iam, which holds
+    ''' Welle. The folder c:\temp is made in it for the program's runs.
     ''' </summary>
     Function NewProject() As String
         Dim root As String = IO.Path.Combine(IO.Path.GetTempPath(), "stcopy" & Guid.NewGuid().ToString("N"))
         WriteFile(root & "/proj/Welle.ipt", "property Bezeichnung=Welle")
         WriteFile(root & "/lib/norm/Schraube.ipt", "property Bezeichnung=Schraube")
         WriteFile(root & "/lib/norm/Schraube.idw", "occurrence Schraube|" & root & "/lib/norm/Schraube.ipt")
-        WriteFile(root & "/proj/A.iam", "property Bezeichnung=Baugruppe", "occurrence Welle:1|" & root & "/proj/Welle.ipt", "occurrence Welle:2|" & root & "/proj/Welle.ipt", "suppressed Schraube:1|" & root & "/lib/norm/Schraube.ipt")
+        WriteFile(root & "/proj/A.iam", "property Bezeichnung=Baugruppe", "occurrence Achse:1|" & root & "/proj/Welle.ipt", "occurrence Achse:2|" & root & "/proj/Welle.ipt", "suppressed Schraube:1|" & root & "/lib/norm/Schraube.ipt")
         WriteFile(root & "/proj/A.idw", "occurrence A|" & root & "/proj/A.iam")
         WriteFile(root & "/proj/B.iam", "occurrence Welle:1|" & root & "/proj/Welle.ipt")
         WriteFile(root & "/proj/B.idw", "occurrence B|" & root & "/proj/B.iam")
@@ -93,9 +94,29 @@ Friend Module Driver
     End Sub
 
     ''' <summary>
-    ''' The lines of a stand-in file, with every path written as "/".
+    ''' Sets the source (a file selects single-file mode) and the target root\out\P1, presses
+    ''' Strukturkopie and returns the texts of the dialogs.
     ''' </summary>
-    Function Entries(ByVal path As String) As String()
-        Return Array.ConvertAll(IO.File.ReadAllLines(path), Function(line) line.Replace("\", "/"))
+    Function Copy(ByVal form As fo_haupt, ByVal root As String, ByVal source As String) As List(Of String)
+        If IO.File.Exists(root & source) Then form.rb_onlyivfile.Checked = True
+        form.tb_quellpfad.Text = root & source
+        form.tb_neuerpfad.Text = root & "/out/P1"
+        Return Raise(form.bt_kopiestart, "OnClick")
+    End Function
+
+    ''' <summary>
+    ''' The files below root\out, each as "/out/...".
+    ''' </summary>
+    Function Copies(ByVal root As String) As String()
+        Dim files As String() = Array.ConvertAll(IO.Directory.GetFiles(root & "/out", "*", IO.SearchOption.AllDirectories), Function(file) file.Substring(root.Length))
+        Array.Sort(files, StringComparer.Ordinal)
+        Return files
+    End Function
+
+    ''' <summary>
+    ''' The lines of a stand-in file below root, with its paths written as "/" and below root.
+    ''' </summary>
+    Function Entries(ByVal root As String, ByVal file As String) As String()
+        Return Array.ConvertAll(IO.File.ReadAllLines(root & file), Function(line) line.Replace("\", "/").Replace(root, ""))
     End Function
 End Module

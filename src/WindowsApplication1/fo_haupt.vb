@@ -759,7 +759,7 @@ Public Class fo_haupt
             Dim I As Integer
             ' Writes field 1 of each entry, the target name without extension, as the part number
             ' into the target file. Each call opens its own Apprentice instance.
-            For I = 1 To zieldateien.GetUpperBound(0) - 1
+            For I = 0 To zieldateien.GetUpperBound(0) - 1
                 If zieldateien(I) <> Nothing Then
 
                     Dim teilungszieldateien As String() = zieldateien(I).Split("#")
