@@ -256,7 +256,6 @@ Public Enum ObjectTypeEnum
     kApplicationObject = 50331904
     kDocumentObject = 50332160
     kApprenticeServerDocumentObject = 50340736
-    kApprenticeServerObject = 50341120
     kDesignProjectObject = 50379008
     kDesignProjectManagerObject = 50401024
 End Enum

@@ -79,7 +79,13 @@ Friend Class StandInDocument
         Return New StandInCollection(found)
     End Function
 
-    Public ReadOnly Property Type() As ObjectTypeEnum Implements ApprenticeServerDocument.Type, AssemblyDocument.Type
+    Public ReadOnly Property Type() As ObjectTypeEnum Implements ApprenticeServerDocument.Type
+        Get
+            Return ObjectTypeEnum.kApprenticeServerDocumentObject
+        End Get
+    End Property
+
+    Public ReadOnly Property DocumentType() As ObjectTypeEnum Implements AssemblyDocument.Type
         Get
             Return ObjectTypeEnum.kDocumentObject
         End Get
