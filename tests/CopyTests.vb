@@ -104,9 +104,11 @@ Public Class CopyTests
             form.tb_iamnumber.Text = "BG-#iamnr"
             form.tb_iptnumber.Text = "T-#iptnr"
             form.cb_firstdraw.Text = "B"
+            WriteFile(root & "/proj/Welle.idw", "occurrence Welle|" & root & "/proj/Welle.ipt")
             Assert.Equal({"Kopieren beendet"}, Copy(form, root, "/proj"))
-            Assert.Equal({"/out/P1/BG-01.iam", "/out/P1/BG-01.idw", "/out/P1/BG-02.iam", "/out/P1/BG-02.idw", "/out/P1/P1.ipj", "/out/P1/T-01.ipt", "/out/P1/norm/T-02.ipt", "/out/P1/stcopy.log"}, Copies(root))
+            Assert.Equal({"/out/P1/BG-01.iam", "/out/P1/BG-01.idw", "/out/P1/BG-02.iam", "/out/P1/BG-02.idw", "/out/P1/P1.ipj", "/out/P1/T-01.idw", "/out/P1/T-01.ipt", "/out/P1/norm/T-02.ipt", "/out/P1/stcopy.log"}, Copies(root))
             Assert.Equal("occurrence B|/out/P1/BG-01.iam", Entries(root, "/out/P1/BG-01.idw")(3))
+            Assert.Equal("occurrence Welle|/out/P1/T-01.ipt", Entries(root, "/out/P1/T-01.idw")(3))
             Assert.Equal("occurrence Achse:2|/out/P1/T-01.ipt", Entries(root, "/out/P1/BG-02.iam")(4))
         End Using
 

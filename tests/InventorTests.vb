@@ -81,6 +81,23 @@ Public Class InventorTests
             form.rb_onlyivfile.Checked = True
             Assert.Equal({"Auf Quelldatei kann nicht zugegriffen werden."}, Copy(form, root, "/proj/X.iam"))
             Assert.False(IO.Directory.Exists(root & "/out"))
+
+            IO.File.Delete(IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "Vorlage.ipj"))
+            Assert.Equal({"Auf die Projektvorlagendatei kann nicht zugegriffen werden." & vbNewLine & "Kopieren kann nicht durchgeführt werden."}, Copy(form, root, "/proj/A.iam"))
+            Assert.Equal({"/out/P1/stcopy.log"}, Copies(root))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FolderModeWithFileAsksAndCopiesTheFileAlone()
+        Dim root As String = NewProject()
+        Using form As fo_haupt = MainForm()
+            form.tb_quellpfad.Text = root & "/proj/B.iam"
+            form.tb_neuerpfad.Text = root & "/out/P1"
+            Dim texts As List(Of String) = Raise(form.bt_kopiestart, "OnClick", answer:=DialogResult.Yes)
+            Assert.StartsWith("Sie haben 'Zeichnungen aus Ordner...' ausgewählt, aber eine einzelne Datei angegeben.", texts(0))
+            Assert.True(form.rb_onlyivfile.Checked)
+            Assert.Equal({"/out/P1/B.iam", "/out/P1/P1.ipj", "/out/P1/Welle.ipt", "/out/P1/stcopy.log"}, Copies(root))
         End Using
     End Sub
 End Class
