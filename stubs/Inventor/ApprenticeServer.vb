@@ -50,9 +50,9 @@ Public Class StandInApprentice
     End Sub
 
     ''' <summary>
-    ''' Writes each queued document to its target, whose folder must exist, and gives it that name.
-    ''' A copy written earlier in the session is written again where it references a renamed
-    ''' document, so copies point at copies.
+    ''' Gives each queued document its target, whose folder must exist, then writes each of them once,
+    ''' after all are renamed. A copy written earlier in the session is written again where it
+    ''' references a renamed document, so copies point at copies.
     ''' </summary>
     Public Sub ExecuteSaveAs() Implements FileSaveAs.ExecuteSaveAs
         Dim renamed As New List(Of StandInDocument)
@@ -63,14 +63,13 @@ Public Class StandInApprentice
                     Throw New IO.DirectoryNotFoundException("Zielordner fehlt: " & item.Value)
                 End If
                 item.Key.FullName = target
-                item.Key.Write()
                 renamed.Add(item.Key)
                 If Not written.Contains(item.Key) Then written.Add(item.Key)
             Next
         Finally
             queue.Clear()
             For Each doc As StandInDocument In written
-                If doc.OccurrenceList.Exists(Function(occ) renamed.Contains(occ.Doc)) Then doc.Write()
+                If renamed.Contains(doc) Or doc.OccurrenceList.Exists(Function(occ) renamed.Contains(occ.Doc)) Then doc.Write()
             Next
         End Try
     End Sub
