@@ -79,13 +79,17 @@ Public Class CopyTests
 
     <Fact>
     Public Sub PathOptionsLeaveFilesOutsideSourceOrInExcludedFolderUncopied()
-        Dim root As String = NewProject()
-        Using form As fo_haupt = MainForm()
-            form.cb_nurdateienpfad.Checked = True
-            Copy(form, root, "/proj")
-            Assert.Equal({"/out/P1/A.iam", "/out/P1/A.idw", "/out/P1/B.iam", "/out/P1/B.idw", "/out/P1/P1.ipj", "/out/P1/Welle.ipt", "/out/P1/stcopy.log"}, Copies(root))
-            Assert.Equal("suppressed Schraube:1|/lib/norm/Schraube.ipt", Entries(root, "/out/P1/A.iam")(5))
-        End Using
+        Dim root As String
+        For Each iams As Boolean In {False, True}
+            root = NewProject()
+            Using form As fo_haupt = MainForm()
+                form.rb_alliam.Checked = iams
+                form.cb_nurdateienpfad.Checked = True
+                Copy(form, root, "/proj")
+                Assert.Equal(If(iams, {"/out/P1/A.iam", "/out/P1/B.iam"}, {"/out/P1/A.iam", "/out/P1/A.idw", "/out/P1/B.iam", "/out/P1/B.idw"}).Concat({"/out/P1/P1.ipj", "/out/P1/Welle.ipt", "/out/P1/stcopy.log"}), Copies(root))
+                Assert.Equal("suppressed Schraube:1|/lib/norm/Schraube.ipt", Entries(root, "/out/P1/A.iam")(5))
+            End Using
+        Next
         root = NewProject()
         Using form As fo_haupt = MainForm()
             form.rb_ordnerauslassen.Checked = True
@@ -108,7 +112,7 @@ Public Class CopyTests
             Assert.Equal({"Kopieren beendet"}, Copy(form, root, "/proj"))
             Assert.Equal({"/out/P1/BG-01.iam", "/out/P1/BG-01.idw", "/out/P1/BG-02.iam", "/out/P1/BG-02.idw", "/out/P1/P1.ipj", "/out/P1/T-01.idw", "/out/P1/T-01.ipt", "/out/P1/norm/T-02.ipt", "/out/P1/stcopy.log"}, Copies(root))
             Assert.Equal("occurrence B|/out/P1/BG-01.iam", Entries(root, "/out/P1/BG-01.idw")(3))
-            Assert.Equal("occurrence Welle|/out/P1/T-01.ipt", Entries(root, "/out/P1/T-01.idw")(3))
+            Assert.Equal({"property Bezeichnung=", "property Bauteilnummer=T-01", "property Bestandsnummer=T-01", "occurrence Welle|/out/P1/T-01.ipt"}, Entries(root, "/out/P1/T-01.idw"))
             Assert.Equal("occurrence Achse:2|/out/P1/T-01.ipt", Entries(root, "/out/P1/BG-02.iam")(4))
         End Using
 

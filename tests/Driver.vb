@@ -34,7 +34,7 @@ Friend Module Driver
     ''' <summary>
     ''' Raises an event of a control (OnClick, OnDoubleClick, OnKeyPress, ...) and returns the texts
     ''' of the dialogs that it opened. Each dialog gets answer; a file or folder dialog first gets
-    ''' chosen as its choice. A dialog that is still open after many answers is closed and reported.
+    ''' chosen (where given) as its choice. A dialog that is still open after many answers is closed and reported.
     ''' </summary>
     Function Raise(ByVal target As Object, ByVal onEvent As String, Optional ByVal e As EventArgs = Nothing, Optional ByVal chosen As String = Nothing, Optional ByVal answer As DialogResult = DialogResult.OK, Optional ByVal onDialog As Action(Of Form) = Nothing) As List(Of String)
         Dim texts As New List(Of String)
@@ -47,7 +47,7 @@ Friend Module Driver
                                            Dim message As FieldInfo = dialog.GetType().GetField("msgbox_text", Hidden)
                                            Dim owner As FieldInfo = dialog.GetType().GetField("owner", Hidden)
                                            If message IsNot Nothing Then texts.Add(message.GetValue(dialog)) Else texts.Add(dialog.Text)
-                                           If TypeOf owner?.GetValue(dialog) Is FolderBrowserDialog Then owner.GetValue(dialog).SelectedPath = chosen
+                                           If TypeOf owner?.GetValue(dialog) Is FolderBrowserDialog And chosen IsNot Nothing Then owner.GetValue(dialog).SelectedPath = chosen
                                            If TypeOf owner?.GetValue(dialog) Is OpenFileDialog Then owner.GetValue(dialog).FileName = chosen
                                            If onDialog Is Nothing Then dialog.DialogResult = answer Else onDialog(dialog)
                                            If ticks > 20 Then

@@ -33,6 +33,10 @@ Public Class InventorTests
             Assert.Equal(root & "/proj", form.tb_quellpfad.Text)
             Assert.Equal({"A", "B"}, form.cb_firstdraw.Items.Cast(Of String).OrderBy(Function(name) name))
             Assert.Equal("In dem angegebenen Pfad sind keine Inventor Zeichnungen vorhanden.", Raise(form.btnBrowse, "OnClick", chosen:=root & "/lib")(1))
+            Copy(form, root, "/proj")
+            Raise(form.btnBrowse, "OnClick", answer:=DialogResult.Cancel)
+            Assert.Equal((root & "/proj").Replace("/", "\"), form.tb_quellpfad.Text)
+            Assert.Equal({"A", "B"}, form.cb_firstdraw.Items.Cast(Of String).OrderBy(Function(name) name))
 
             form.rb_onlyivfile.Checked = True
             Raise(form.btnBrowse, "OnClick", chosen:=root & "/proj/A.iam")

@@ -506,9 +506,9 @@ Public Class fo_haupt
                         Found = True
                         ' For a drawing whose first reference was already copied, the number just
                         ' taken for the drawing is handed back. The drawing then takes the copied
-                        ' model's target name with .idw, unless that file already exists. Example:
-                        ' the model was copied as D:\neu\005.iam, so the drawing becomes
-                        ' D:\neu\005.idw and iam_nummer drops back by one.
+                        ' model's target name with .idw, and that name as its part number, unless
+                        ' that file already exists. Example: the model was copied as D:\neu\005.iam,
+                        ' so the drawing becomes D:\neu\005.idw and iam_nummer drops back by one.
                         If (System.IO.Path.GetExtension(oDoc.FullFileName).ToLower = ".idw") Then
                             Dim zuli As String = Nothing
                             zuli = teilungszieldateien(0)
@@ -525,6 +525,7 @@ Public Class fo_haupt
                             zuli = System.IO.Path.ChangeExtension(zuli, ".idw")
                             If System.IO.File.Exists(zuli) = False Then
                                 Zielpfad = zuli
+                                oldfilename = System.IO.Path.GetFileNameWithoutExtension(zuli)
                             End If
                         End If
                     End If
@@ -901,7 +902,7 @@ Public Class fo_haupt
             tb_quellpfad.Text = testingfolder
         End If
 
-        If rb_kopieordneridw.Checked = True Then
+        If rb_onlyivfile.Checked = False Then
             arbeitsbereich = tb_quellpfad.Text
         Else
             arbeitsbereich = IO.Path.GetDirectoryName(tb_quellpfad.Text)
@@ -1414,7 +1415,7 @@ Public Class fo_haupt
         Dim isdriverready1 As Boolean
 
         ' create a new DriveInfo object from the given path
-        Dim di As New IO.DriveInfo(sDrive)
+        Dim di As New IO.DriveInfo(IO.Path.GetFullPath(sDrive))
 
         ' initialize the return value to the IsReady property
         isdriverready1 = di.IsReady
