@@ -450,8 +450,8 @@ Public Interface [Property]
 End Interface
 
 ''' <summary>
-''' Declared with the IID of the default interface ApprenticeServer. The coclass CLSID is the
-''' program's Apprentice_Type and its ProgId is "Inventor.ApprenticeServer".
+''' Declared with the IID of the default interface ApprenticeServer. The coclass CLSID is
+''' C343ED84-A129-11D3-B799-0060B0F159EF and its ProgId is "Inventor.ApprenticeServer".
 ''' </summary>
 <System.Runtime.InteropServices.ComImport()> _
 <System.Runtime.InteropServices.GuidAttribute("C343ED82-A129-11D3-B799-0060B0F159EF")> _
