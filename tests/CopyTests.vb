@@ -8,6 +8,7 @@ Public Class CopyTests
     Public Sub OneFileCopiesReferencesProjectFileNumbersAndLog()
         Dim root As String = NewProject()
         Using form As fo_haupt = MainForm()
+            IO.Directory.Delete("c:/temp", True)
             Assert.Equal({"Kopieren abgeschlossen."}, Copy(form, root, "/proj/A.idw"))
             Assert.Equal({"/out/P1/A.iam", "/out/P1/A.idw", "/out/P1/P1.ipj", "/out/P1/Welle.ipt", "/out/P1/norm/Schraube.ipt", "/out/P1/stcopy.log"}, Copies(root))
             Assert.Equal({"property Bezeichnung=", "property Bauteilnummer=A", "property Bestandsnummer=A", "occurrence A|/out/P1/A.iam"}, Entries(root, "/out/P1/A.idw"))
@@ -36,6 +37,20 @@ Public Class CopyTests
                      form.tb_anhang.Text = "neu_"
                  End Sub, "neu_A", "neu_Welle", "neu_Schraube")
         CopiesAs(Sub(form) form.cb_appendbez.Checked = True, "A Baugruppe", "Welle Welle", "Schraube Schraube")
+        CopiesAs(Sub(form)
+                     form.cb_namenersetzen.Checked = True
+                     form.tb_vorhtext.Text = "A"
+                     form.tb_ersetzendurch.Text = "X"
+                     form.cbvornachtext.Checked = True
+                     form.tb_anhang.Text = "_neu"
+                 End Sub, "X_neu", "Welle_neu", "Schraube_neu")
+
+        Dim root As String = NewProject()
+        Using form As fo_haupt = MainForm()
+            form.cb_appendbez.Checked = True
+            Copy(form, root, "/proj/A.idw")
+            Assert.Equal("occurrence A|/out/P1/A Baugruppe.iam", Entries(root, "/out/P1/A Baugruppe.idw")(3))
+        End Using
     End Sub
 
     ''' <summary>

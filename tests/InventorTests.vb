@@ -60,6 +60,12 @@ Public Class InventorTests
             Assert.Contains("Zeichnung: " & (root & "/lib/norm/Schraube.idw").Replace("/", "\"), IO.File.ReadAllText("c:/temp/temp_idw_del.txt"))
             Assert.Equal({"occurrence Welle:1|/out/P1/Welle.ipt", "occurrence Welle:2|/out/P1/Welle.ipt"}, Entries(root, "/out/P1/A.iam").Skip(3))
         End Using
+        root = NewProject()
+        Using form As fo_haupt = MainForm()
+            form.cb_bgtreerename.Checked = True
+            Copy(form, root, "/proj")
+            Assert.Equal({"occurrence Welle:1|/out/P1/Welle.ipt", "occurrence Welle:2|/out/P1/Welle.ipt", "suppressed Schraube:1|/out/P1/norm/Schraube.ipt"}, Entries(root, "/out/P1/A.iam").Skip(3))
+        End Using
     End Sub
 
     <Fact>

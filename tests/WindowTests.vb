@@ -73,6 +73,20 @@ Public Class WindowTests
     End Sub
 
     <Fact>
+    Public Sub DroppedFileSetsPathsAndOtherDataLeavesThem()
+        Using form As fo_haupt = MainForm()
+            Raise(form.tb_quellpfad, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, {"/p/A.iam"}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None))
+            Raise(form.tb_quellpfad, "OnDragLeave")
+            Assert.True(form.rb_onlyivfile.Checked)
+            Dim text As New DragEventArgs(New DataObject("Text"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
+            Raise(form.tb_quellpfad, "OnDragDrop", text)
+            Raise(form.tb_neuerpfad, "OnDragOver", text)
+            Raise(form.tb_neuerpfad, "OnDragDrop", text)
+            Assert.Equal({"/p/A.iam", ""}, {form.tb_quellpfad.Text, form.tb_neuerpfad.Text})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TargetPathTakesOnlyPathCharacters()
         Using form As fo_haupt = MainForm()
             form.tb_neuerpfad.Text = "C:\a"

@@ -191,6 +191,12 @@ Public Interface ComponentOccurrence
 
     <System.Runtime.InteropServices.DispId(67113833)> _
     Sub Unsuppress()
+
+    ''' <summary>
+    ''' No source gives the DispId of Suppress, so none is declared: the call finds the member by
+    ''' its name.
+    ''' </summary>
+    Sub Suppress()
 End Interface
 
 

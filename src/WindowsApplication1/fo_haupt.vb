@@ -40,6 +40,10 @@ Public Class fo_haupt
     ''' Name of the global mutex that blocks a second interactive instance in fo_haupt_Load.
     ''' </summary>
     Const ID As String = "{71E34384-3A08-4489-B2B1-91D99S51274}"
+    ''' <summary>
+    ''' Kept for the life of the window, so that the mutex named by ID is not released earlier.
+    ''' </summary>
+    Dim globalmutex As System.Threading.Mutex
 
 #Region "Ordner durchsuchen"
     ''' <summary>
@@ -436,6 +440,7 @@ Public Class fo_haupt
             dateiname = dateiname.Replace(Vorhandlung, Ersetzen)
             Zielpfad = System.IO.Path.GetDirectoryName(Zielpfad) & "\" & dateiname
             oldfilename = oldfilename.Replace(Vorhandlung, Ersetzen)
+            zielpfadteile = Zielpfad.Split(".")
         End If
 
         If cbvornachtext.Checked = True Or cb_appendbez.Checked = True Then
@@ -689,11 +694,14 @@ Public Class fo_haupt
                     End If
 
                     Dim documentextensiontemp As String = System.IO.Path.GetExtension(oDoc.FullFileName)
+                    Dim name_der_zeichnung As Boolean = False
 
                     ' For a drawing, the first reference copied takes the folder and base name of
                     ' oDoc.FullFileName with its own extension, so model and drawing share a name.
-                    ' The number just drawn for it is handed back.
+                    ' The number just drawn for it is handed back. That name already holds the
+                    ' designation, so it is not appended again below.
                     If firstLoopIteration = True And documentextensiontemp.ToLower = ".idw" Then
+                        name_der_zeichnung = True
                         Dim referDocextensiontemp As String = System.IO.Path.GetExtension(currentDocPathOriginal)
                         currentDocPathOriginal = System.IO.Path.GetDirectoryName(oDoc.FullFileName)
                         currentDocPathOriginal = currentDocPathOriginal & "\" & System.IO.Path.GetFileNameWithoutExtension(oDoc.FullFileName) & referDocextensiontemp
@@ -705,7 +713,7 @@ Public Class fo_haupt
 
                     End If
                     RefDoc.DisplayName = System.IO.Path.GetFileNameWithoutExtension(currentDocPathOriginal)
-                    If cb_appendbez.Checked = True Then
+                    If cb_appendbez.Checked = True And name_der_zeichnung = False Then
                         Dim bezeichnung As String
                         bezeichnung = prop_lesen(RefDoc.FullFileName, "Bezeichnung", RefDoc)
                         If bezeichnung <> "" Then
@@ -1050,7 +1058,7 @@ Public Class fo_haupt
                 System.IO.File.WriteAllText(quellpfadordner & "\stcopy.log", protokoll)
             End If
         End If
-        If temp_idw_del Is Nothing = False Then
+        If temp_idw_del <> Nothing Then
             System.IO.File.WriteAllText("c:\temp\temp_idw_del.txt", temp_idw_del)
         End If
 
@@ -1286,7 +1294,7 @@ Public Class fo_haupt
         ' instanceCountOne is False when another process already owns the mutex named by ID. A
         ' second instance is refused only when it has no arguments, so command-line runs can run
         ' beside an open window.
-        Dim globalmutex = New System.Threading.Mutex(False, ID, instanceCountOne)
+        globalmutex = New System.Threading.Mutex(False, ID, instanceCountOne)
 
         'Prüfung ob nicht bereits eine Units-Instanz oder Startparameter betreffend aktiv ist.
         If instanceCountOne = False And argumentenzahl = 1 Then
@@ -1561,7 +1569,7 @@ Public Class fo_haupt
                                     End If
                                     Try
                                         oCompOcc.Name = NewBaseFileName
-                                        If weareinneroffice = True Then oCompOcc.Unsuppress()
+                                        If weareinneroffice = True Then oCompOcc.Suppress()
                                     Catch ex As Exception
                                         protokoll = protokoll & "Funktion bgtreerename oCompOcc.newname " & vbNewLine & ex.Message & oCompOcc.ReferencedDocumentDescriptor.ReferencedFileDescriptor.FullFileName & vbNewLine
                                     End Try
@@ -1708,8 +1716,8 @@ Public Class fo_haupt
 #Region "Funktion Drag and Drop"
     'Drop aus Windows Explorer 
     Private Sub tb_quellpfad_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tb_quellpfad.DragDrop
-        ' Only the first dropped item is used.
-        DirectCast(sender, System.Windows.Forms.TextBox).Text =
+        ' Only the first dropped item is used. Other data than files leaves the text as it is.
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then DirectCast(sender, System.Windows.Forms.TextBox).Text =
          CType(e.Data.GetData(DataFormats.FileDrop), Array).GetValue(0).ToString()
 
     End Sub
@@ -1726,12 +1734,12 @@ Public Class fo_haupt
         End If
     End Sub
     Private Sub tb_neuerpfad_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tb_neuerpfad.DragDrop
-        DirectCast(sender, System.Windows.Forms.TextBox).Text =
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then DirectCast(sender, System.Windows.Forms.TextBox).Text =
          CType(e.Data.GetData(DataFormats.FileDrop), Array).GetValue(0).ToString()
     End Sub
     Private Sub tb_neuerpfad_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tb_neuerpfad.DragOver
         ' Sets the text on every drag move, not only on drop.
-        DirectCast(sender, System.Windows.Forms.TextBox).Text =
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then DirectCast(sender, System.Windows.Forms.TextBox).Text =
        CType(e.Data.GetData(DataFormats.FileDrop), Array).GetValue(0).ToString()
 
     End Sub

@@ -198,6 +198,10 @@ Friend Class StandInOccurrence
         Suppressed = False
     End Sub
 
+    Public Sub Suppress() Implements ComponentOccurrence.Suppress
+        Suppressed = True
+    End Sub
+
     Public Sub Delete() Implements ComponentOccurrence.Delete
         Owner.OccurrenceList.Remove(Me)
     End Sub
