@@ -395,7 +395,7 @@ Public Class fo_haupt
         Dim Quellpfad As String
         Dim Zielpfad As String
         Dim oldfilename As String
-        Dim Vorhandlung As String = tb_vorhtext.Text
+        Dim Suchtext As String = tb_vorhtext.Text
         Dim Ersetzen As String = Nothing
         If cb_namenersetzen.Checked = True Then
             Ersetzen = tb_ersetzendurch.Text
@@ -437,9 +437,9 @@ Public Class fo_haupt
         If cb_namenersetzen.Checked = True Then
             Dim dateiname As String
             dateiname = System.IO.Path.GetFileName(Zielpfad)
-            dateiname = dateiname.Replace(Vorhandlung, Ersetzen)
+            dateiname = dateiname.Replace(Suchtext, Ersetzen)
             Zielpfad = System.IO.Path.GetDirectoryName(Zielpfad) & "\" & dateiname
-            oldfilename = oldfilename.Replace(Vorhandlung, Ersetzen)
+            oldfilename = oldfilename.Replace(Suchtext, Ersetzen)
             zielpfadteile = Zielpfad.Split(".")
         End If
 
@@ -515,9 +515,9 @@ Public Class fo_haupt
                         ' that file already exists. Example: the model was copied as D:\neu\005.iam,
                         ' so the drawing becomes D:\neu\005.idw and iam_nummer drops back by one.
                         If (System.IO.Path.GetExtension(oDoc.FullFileName).ToLower = ".idw") Then
-                            Dim zuli As String = Nothing
-                            zuli = teilungszieldateien(0)
-                            Dim extensiontemp As String = System.IO.Path.GetExtension(zuli).ToLower
+                            Dim modellziel As String = Nothing
+                            modellziel = teilungszieldateien(0)
+                            Dim extensiontemp As String = System.IO.Path.GetExtension(modellziel).ToLower
                             Select Case extensiontemp
                                 Case ".idw"
                                     iam_nummer = iam_nummer - 1
@@ -527,10 +527,10 @@ Public Class fo_haupt
                                     iam_nummer = iam_nummer - 1
                             End Select
 
-                            zuli = System.IO.Path.ChangeExtension(zuli, ".idw")
-                            If System.IO.File.Exists(zuli) = False Then
-                                Zielpfad = zuli
-                                oldfilename = System.IO.Path.GetFileNameWithoutExtension(zuli)
+                            modellziel = System.IO.Path.ChangeExtension(modellziel, ".idw")
+                            If System.IO.File.Exists(modellziel) = False Then
+                                Zielpfad = modellziel
+                                oldfilename = System.IO.Path.GetFileNameWithoutExtension(modellziel)
                             End If
                         End If
                     End If
@@ -601,7 +601,7 @@ Public Class fo_haupt
                 ' Keeps the leading backslash, which the concatenations below rely on.
                 Dim currentAsmBasename As String = RefDoc.FullFileName.Substring(RefDoc.FullFileName.LastIndexOf("\"))
                 If cb_namenersetzen.Checked = True Then
-                    currentAsmBasename = currentAsmBasename.Replace(Vorhandlung, Ersetzen)
+                    currentAsmBasename = currentAsmBasename.Replace(Suchtext, Ersetzen)
                 End If
                 Dim currentDocPathOriginal As String
                 ' A reference from another folder than the top file goes into a subfolder of the
@@ -672,16 +672,16 @@ Public Class fo_haupt
                 If Found = False Then
                     If tc_umbenennen.SelectedTab.Name = "tp_nummerngenerator" Then
                         Dim extensiontemp As String = System.IO.Path.GetExtension(currentDocPathOriginal)
-                        Dim jajaEXTENSION As String = extensiontemp
+                        Dim nummernextension As String = extensiontemp
 
                         If extensiontemp.ToLower = ".idw" Then
                             If oIVDoc.AllReferencedDocuments.Count <> 0 Then
-                                jajaEXTENSION = System.IO.Path.GetExtension(RefDoc.AllReferencedDocuments(1).FullFileName)
+                                nummernextension = System.IO.Path.GetExtension(RefDoc.AllReferencedDocuments(1).FullFileName)
                             End If
                         End If
 
                         If Found = False Then
-                            pruefe_anpassen = nummerngenerator(jajaEXTENSION, RefDoc.FullFileName)
+                            pruefe_anpassen = nummerngenerator(nummernextension, RefDoc.FullFileName)
                         Else
 
 
@@ -835,12 +835,12 @@ Public Class fo_haupt
         tb_neuerpfad.Text = tb_neuerpfad.Text.Replace("/", "\")
 
         If tc_umbenennen.SelectedTab.Name = "tp_nummerngenerator" Then
-            Dim Test As String = tb_iamnumber.Text.Replace("#iamnr", "")
-            Dim TEST1 As String = tb_iptnumber.Text.Replace("#iptnr", "")
+            Dim iamrest As String = tb_iamnumber.Text.Replace("#iamnr", "")
+            Dim iptrest As String = tb_iptnumber.Text.Replace("#iptnr", "")
             ' Compares the templates with their placeholders removed; equal remainders mean both
             ' counters produce names in the same range. With the default templates both remainders
             ' are empty, so the message appears. It only warns and the copy still runs.
-            If TEST1 = Test Then
+            If iptrest = iamrest Then
                 MessageBox.Show("Die Umbenennregel im Nummerngenerator würde überschneidende Nummernkreise produzieren. Bitte die Regel korrigieren.", _
                                 "Fehler Nummernkreis", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
@@ -1116,14 +1116,14 @@ Public Class fo_haupt
 
         Try
             If System.IO.File.Exists(pfad) Then
-                Dim visi As Inventor.PropertySets
+                Dim oPropSets As Inventor.PropertySets
                 If System.IO.Path.GetExtension(pfad).ToLower = ".idw" Then
-                    visi = inv_document.AllReferencedDocuments.Item(1).PropertySets
+                    oPropSets = inv_document.AllReferencedDocuments.Item(1).PropertySets
                 Else
-                    visi = inv_document.PropertySets
+                    oPropSets = inv_document.PropertySets
                 End If
 
-                For Each oPropSet In visi
+                For Each oPropSet In oPropSets
                     If oPropSet.Name = "Design Tracking Properties" Then
                         For Each oProp In oPropSet
                             If oProp.DisplayName = varname Then
@@ -1156,7 +1156,7 @@ Public Class fo_haupt
         ' a value changed, so unchanged files are not rewritten. Errors only go into protokoll.
         Dim oProp As Inventor.Property                         'Property-Objekt
         Dim oPropSet As Inventor.PropertySet                   'PropertySet-Objekt
-        Dim somethingwittenToFile As Boolean = False
+        Dim somethingWrittenToFile As Boolean = False
 
         Dim apprentice As Inventor.ApprenticeServerComponent                    'Apprentice-Objekt
         Dim oDoc As Inventor.ApprenticeServerDocument
@@ -1174,13 +1174,13 @@ Public Class fo_haupt
                             If oProp.DisplayName = "Bauteilnummer" Then
                                 If Not oProp.Value = wert Then
                                     oProp.Value = wert
-                                    somethingwittenToFile = True
+                                    somethingWrittenToFile = True
                                 End If
                             End If
                             If oProp.DisplayName = "Bestandsnummer" Then
                                 If Not oProp.Value = wert Then
                                     oProp.Value = wert
-                                    somethingwittenToFile = True
+                                    somethingWrittenToFile = True
                                 End If
                             End If
                         Next
@@ -1191,7 +1191,7 @@ Public Class fo_haupt
             Else
                 protokoll = protokoll & "Fehler Function prop_schreiben: " & pfad & " Datei ist nicht vorhanden." & vbNewLine & vbNewLine
             End If
-            If somethingwittenToFile = True Then oDoc.PropertySets.FlushToFile()
+            If somethingWrittenToFile = True Then oDoc.PropertySets.FlushToFile()
         Catch ex As Exception
 
             protokoll = protokoll & "Function prop_schreiben: " & pfad & " Fehler:" & ex.Message & vbNewLine & vbNewLine
@@ -1420,13 +1420,13 @@ Public Class fo_haupt
             As Boolean
         ' With bCheckWriteAccess the unchanged label is written back, which throws when the drive
         ' cannot be written. IsReady is read before that.
-        Dim isdriverready1 As Boolean
+        Dim driveIsReady As Boolean
 
         ' create a new DriveInfo object from the given path
         Dim di As New IO.DriveInfo(IO.Path.GetFullPath(sDrive))
 
         ' initialize the return value to the IsReady property
-        isdriverready1 = di.IsReady
+        driveIsReady = di.IsReady
 
         ' if drive should be Write Accessable
         If bCheckWriteAccess = True Then
@@ -1438,7 +1438,7 @@ Public Class fo_haupt
         End If
 
         ' return the IsReady value  
-        Return isdriverready1
+        Return driveIsReady
     End Function
 #End Region
 
@@ -1491,8 +1491,8 @@ Public Class fo_haupt
 
                 oFileManager = oInventorApp.FileManager
 
-                Dim ohocheinmaloa As Inventor.NameValueMap
-                ohocheinmaloa = oInventorApp.TransientObjects.CreateNameValueMap
+                Dim oOpenOptions As Inventor.NameValueMap
+                oOpenOptions = oInventorApp.TransientObjects.CreateNameValueMap
 
                 Dim EnvironmentName As String = Nothing
                 Dim Designname As String = Nothing
@@ -1500,15 +1500,15 @@ Public Class fo_haupt
                 Try
                     ' Opens with these representations first. If that fails or returns Nothing, a
                     ' plain Open is used.
-                    ohocheinmaloa.Add("LevelOfDetailRepresentation", "Configuration")
-                    ohocheinmaloa.Add("DesignViewRepresentation", "Default")
+                    oOpenOptions.Add("LevelOfDetailRepresentation", "Configuration")
+                    oOpenOptions.Add("DesignViewRepresentation", "Default")
                 Catch ex As Exception
                     protokoll = protokoll & "Fehler Funktion bgtreerename - Lesen letzte aktive Ansicht/LOD Datei: " & Datei.FullName & vbNewLine & vbNewLine
                 End Try
 
                 Try
                     'Modell mit Referenzierten Lod öffnen wenn nicht, dann normal öffnen   ---------
-                    oIVBoom = oInventorApp.Documents.OpenWithOptions(Datei.FullName, ohocheinmaloa, True)
+                    oIVBoom = oInventorApp.Documents.OpenWithOptions(Datei.FullName, oOpenOptions, True)
 
                     If oIVBoom Is Nothing Then
                         oIVBoom = oInventorApp.Documents.Open(Datei.FullName, True)
@@ -1560,16 +1560,16 @@ Public Class fo_haupt
                                     speichercounter = speichercounter + 1
                                     foundfile_in_invarray = False
 
-                                    Dim weareinneroffice As Boolean = False      'new if for checking if the officedocumant was suppressed
+                                    Dim warunterdrueckt As Boolean = False      'merkt, ob die Komponente unterdrückt war
 
 
                                     If oCompOcc.Suppressed Then
                                         oCompOcc.Unsuppress()
-                                        weareinneroffice = True
+                                        warunterdrueckt = True
                                     End If
                                     Try
                                         oCompOcc.Name = NewBaseFileName
-                                        If weareinneroffice = True Then oCompOcc.Suppress()
+                                        If warunterdrueckt = True Then oCompOcc.Suppress()
                                     Catch ex As Exception
                                         protokoll = protokoll & "Funktion bgtreerename oCompOcc.newname " & vbNewLine & ex.Message & oCompOcc.ReferencedDocumentDescriptor.ReferencedFileDescriptor.FullFileName & vbNewLine
                                     End Try
@@ -1590,20 +1590,20 @@ Public Class fo_haupt
                                                 Debug.WriteLine("delete ?")
                                                 Dim modelidwexists As Boolean
 
-                                                Dim checkme As String = oCompOcc.ReferencedDocumentDescriptor.ReferencedFileDescriptor.FullFileName
-                                                checkme = checkme.Replace(".iam", ".idw")
-                                                checkme = checkme.Replace(".IAM", ".idw")
-                                                checkme = checkme.Replace(".ipt", ".idw")
-                                                checkme = checkme.Replace(".IPT", ".idw")
-                                                modelidwexists = System.IO.File.Exists(checkme)
+                                                Dim zeichnungspfad As String = oCompOcc.ReferencedDocumentDescriptor.ReferencedFileDescriptor.FullFileName
+                                                zeichnungspfad = zeichnungspfad.Replace(".iam", ".idw")
+                                                zeichnungspfad = zeichnungspfad.Replace(".IAM", ".idw")
+                                                zeichnungspfad = zeichnungspfad.Replace(".ipt", ".idw")
+                                                zeichnungspfad = zeichnungspfad.Replace(".IPT", ".idw")
+                                                modelidwexists = System.IO.File.Exists(zeichnungspfad)
                                                 ' Every candidate drawing is recorded in
                                                 ' temp_idw_del, whether or not it exists.
-                                                temp_idw_del = temp_idw_del & "Zeichnung: " & checkme & vbNewLine & "Modell:    " & oCompOcc.ReferencedDocumentDescriptor.ReferencedFileDescriptor.FullFileName & vbNewLine & "vorhanden: " & modelidwexists & vbNewLine & vbNewLine
+                                                temp_idw_del = temp_idw_del & "Zeichnung: " & zeichnungspfad & vbNewLine & "Modell:    " & oCompOcc.ReferencedDocumentDescriptor.ReferencedFileDescriptor.FullFileName & vbNewLine & "vorhanden: " & modelidwexists & vbNewLine & vbNewLine
                                                 Debug.WriteLine("Inhalt temp_idw_del: " & temp_idw_del)
 
                                                 If modelidwexists Then
-                                                    Debug.WriteLine("lösche zeichnung " & checkme)
-                                                    System.IO.File.Delete(checkme)
+                                                    Debug.WriteLine("lösche zeichnung " & zeichnungspfad)
+                                                    System.IO.File.Delete(zeichnungspfad)
                                                 End If
 
                                             End If
