@@ -6,7 +6,7 @@ Public Class fo_haupt
     'Global Variables
 
     Dim oInventorApp As Inventor.Application                'Aktive Inventor Instanz oder starten
-    Dim oIVBoom As Inventor.AssemblyDocument                'Is der Dokument Object für die .IAM Kopieraktion bgTreeRename
+    Dim oIVAssembly As Inventor.AssemblyDocument            'Is der Dokument Object für die .IAM Kopieraktion bgTreeRename
     Dim oIVDraw As Inventor.DrawingDocument                 'Is der Dokument Object für die .IDW Kopieraktion bgTreeRename
     Dim oIVPart As Inventor.PartDocument                    'Is der Dokument Object für die .IPT Kopieraktion bgTreeRename
     Dim oIVDoc As Inventor.Document                         'Is der Dokument Object für die Ein Datei Kopieraktion
@@ -185,7 +185,7 @@ Public Class fo_haupt
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub btnCancel_Click(ByVal sender As System.Object, _
+    Private Sub bt_beenden_Click(ByVal sender As System.Object, _
                                 ByVal e As System.EventArgs) _
                                 Handles bt_beenden.Click
 
@@ -231,7 +231,7 @@ Public Class fo_haupt
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub txtDirectoryPath_DoubleClick(ByVal sender As System.Object, _
+    Private Sub tb_quellpfad_DoubleClick(ByVal sender As System.Object, _
                                        ByVal e As System.EventArgs) _
                                        Handles tb_quellpfad.DoubleClick
 
@@ -593,24 +593,24 @@ Public Class fo_haupt
                 tsslbl_status.Text = "Kopiere: " & RefDoc.FullDocumentName.Substring(RefDoc.FullDocumentName.LastIndexOf("\") + 1)
 
                 'Bearbeitung Pfade erstellen schleife Referenzierte Dokumente
-                Dim inventorSkizzenverzeichnistemp As String = RefDoc.FullFileName
-                Dim inventorSkizzenverzeichnis As String = tb_quellpfad.Text
-                inventorSkizzenverzeichnistemp = inventorSkizzenverzeichnistemp.Remove(inventorSkizzenverzeichnistemp.LastIndexOf("\"))
-                inventorSkizzenverzeichnis = inventorSkizzenverzeichnis.Remove(inventorSkizzenverzeichnis.LastIndexOf("\"))
+                Dim refverzeichnis As String = RefDoc.FullFileName
+                Dim topverzeichnis As String = tb_quellpfad.Text
+                refverzeichnis = refverzeichnis.Remove(refverzeichnis.LastIndexOf("\"))
+                topverzeichnis = topverzeichnis.Remove(topverzeichnis.LastIndexOf("\"))
 
                 ' Keeps the leading backslash, which the concatenations below rely on.
-                Dim currentAsmBasename As String = RefDoc.FullFileName.Substring(RefDoc.FullFileName.LastIndexOf("\"))
+                Dim currentDocBasename As String = RefDoc.FullFileName.Substring(RefDoc.FullFileName.LastIndexOf("\"))
                 If cb_namenersetzen.Checked = True Then
-                    currentAsmBasename = currentAsmBasename.Replace(Suchtext, Ersetzen)
+                    currentDocBasename = currentDocBasename.Replace(Suchtext, Ersetzen)
                 End If
                 Dim currentDocPathOriginal As String
                 ' A reference from another folder than the top file goes into a subfolder of the
                 ' target, named after its own last folder level only. Example: C:\lib\norm\S.ipt
                 ' copied for C:\proj\A.iam with target D:\neu gives D:\neu\norm\S.ipt.
-                If inventorSkizzenverzeichnistemp <> inventorSkizzenverzeichnis Then   ' ist die Datei in einem anderen Ordner?
-                    currentDocPathOriginal = tb_neuerpfad.Text & inventorSkizzenverzeichnistemp.Substring(inventorSkizzenverzeichnistemp.LastIndexOf("\")) & currentAsmBasename
+                If refverzeichnis <> topverzeichnis Then   ' ist die Datei in einem anderen Ordner?
+                    currentDocPathOriginal = tb_neuerpfad.Text & refverzeichnis.Substring(refverzeichnis.LastIndexOf("\")) & currentDocBasename
                 Else
-                    currentDocPathOriginal = tb_neuerpfad.Text & currentAsmBasename
+                    currentDocPathOriginal = tb_neuerpfad.Text & currentDocBasename
                 End If
                 Dim currentDocPathExtension(1) As String
                 currentDocPathExtension(1) = System.IO.Path.GetExtension(currentDocPathOriginal)
@@ -1067,7 +1067,7 @@ Public Class fo_haupt
 
 #End Region
 
-#Region "Programm beendne Klick Event"
+#Region "Programm beenden Klick Event"
     ''' <summary>
     ''' Wenn Anwendungsmenue Beenden angeclickt wird soll das Programm beendet werden
     ''' </summary>
@@ -1296,7 +1296,7 @@ Public Class fo_haupt
         ' beside an open window.
         globalmutex = New System.Threading.Mutex(False, ID, instanceCountOne)
 
-        'Prüfung ob nicht bereits eine Units-Instanz oder Startparameter betreffend aktiv ist.
+        'Prüfung ob nicht bereits eine Programm-Instanz oder Startparameter betreffend aktiv ist.
         If instanceCountOne = False And argumentenzahl = 1 Then
             MessageBox.Show("Programm ist bereits gestartet." & vbNewLine & "Doppelte Programmstarts sind nicht zulässig.", "Hinweis", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             System.Windows.Forms.Application.Exit()
@@ -1394,7 +1394,7 @@ Public Class fo_haupt
     End Sub
 #End Region
 
-#Region "Click event for deaktivatingDataGrid"
+#Region "Zeichnungen aus Ordner CheckedChanged Event"
     Private Sub rb_kopieordneridw_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rb_kopieordneridw.CheckedChanged
         If rb_kopieordneridw.Checked = True Then
             cb_firstdraw.Enabled = True
@@ -1448,7 +1448,7 @@ Public Class fo_haupt
     End Sub
 #End Region
 
-#Region "BugTreeClean & Suppressed entfernen"
+#Region "BG Tree Clean & Suppressed entfernen"
     ''' <summary>
     ''' Benennt im Baum alle untergeordneten Komponenten nach
     ''' Dateinamen um (setzen).
@@ -1475,7 +1475,7 @@ Public Class fo_haupt
 
         For Each Datei As FileInfo In dateiliste
             If System.IO.File.Exists(Datei.FullName) Then
-                oIVBoom = Nothing
+                oIVAssembly = Nothing
                 Dim speicherarray As String() = Nothing
                 Dim speichercounter As Integer = 0
                 ReDim speicherarray(speichercounter)
@@ -1485,7 +1485,7 @@ Public Class fo_haupt
                 Dim foundfile_in_invarray As Boolean = True
 
                 Dim oFileManager As Inventor.FileManager
-                Dim oBoomDef As Inventor.ComponentDefinition
+                Dim oAssemblyDef As Inventor.ComponentDefinition
 
                 tsslbl_status.Text = modus & " " & Datei.Name
 
@@ -1508,23 +1508,23 @@ Public Class fo_haupt
 
                 Try
                     'Modell mit Referenzierten Lod öffnen wenn nicht, dann normal öffnen   ---------
-                    oIVBoom = oInventorApp.Documents.OpenWithOptions(Datei.FullName, oOpenOptions, True)
+                    oIVAssembly = oInventorApp.Documents.OpenWithOptions(Datei.FullName, oOpenOptions, True)
 
-                    If oIVBoom Is Nothing Then
-                        oIVBoom = oInventorApp.Documents.Open(Datei.FullName, True)
+                    If oIVAssembly Is Nothing Then
+                        oIVAssembly = oInventorApp.Documents.Open(Datei.FullName, True)
                     End If
-                    oIVBoom.Update()
+                    oIVAssembly.Update()
                 Catch ex As Exception
                     protokoll = protokoll & "Fehler Funktion bgTreeRename " & modus & " Meldung: " & ex.Message & vbNewLine & vbNewLine
-                    oIVBoom = oInventorApp.Documents.Open(Datei.FullName, True)
-                    oIVBoom.Update()
+                    oIVAssembly = oInventorApp.Documents.Open(Datei.FullName, True)
+                    oIVAssembly.Update()
                 End Try
-                oIVBoom.DisplayName = System.IO.Path.GetFileNameWithoutExtension(oIVBoom.FullFileName)
+                oIVAssembly.DisplayName = System.IO.Path.GetFileNameWithoutExtension(oIVAssembly.FullFileName)
                 'Namenszuweisung
 
-                oBoomDef = oIVBoom.ComponentDefinition
+                oAssemblyDef = oIVAssembly.ComponentDefinition
 
-                For Each oCompOcc As Inventor.ComponentOccurrence In oBoomDef.Occurrences
+                For Each oCompOcc As Inventor.ComponentOccurrence In oAssemblyDef.Occurrences
                     If oCompOcc.ReferencedDocumentDescriptor Is Nothing = False Then
                         NewBaseFileName = System.IO.Path.GetFileNameWithoutExtension(oCompOcc.ReferencedDocumentDescriptor.ReferencedFileDescriptor.FullFileName)
                         If NewBaseFileName = Nothing Then
@@ -1584,7 +1584,7 @@ Public Class fo_haupt
                                                 oCompOcc.Unsuppress()
                                             End If
                                             Debug.WriteLine("update")
-                                            oIVBoom.Update()
+                                            oIVAssembly.Update()
 
                                             If cb_deleteidw.Checked = True Then
                                                 Debug.WriteLine("delete ?")
@@ -1624,7 +1624,7 @@ Public Class fo_haupt
                 Try
                     ' True also saves dependent documents. A save error is logged and the next
                     ' assembly follows.
-                    oIVBoom.Save2(True)
+                    oIVAssembly.Save2(True)
                 Catch ex As Exception
                     protokoll = protokoll & "Fehler Funktion bgTreeRename " & modus & " Meldung: " & ex.Message & vbNewLine & vbNewLine
                 End Try
@@ -1697,7 +1697,7 @@ Public Class fo_haupt
     End Sub
 #End Region
 
-#Region "Change Event Mode Clean"""
+#Region "Change Event Mode Clean"
     Private Sub cb_modelclean_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb_modelclean.CheckedChanged
 
     End Sub
