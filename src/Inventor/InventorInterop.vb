@@ -330,20 +330,6 @@ Public Interface Documents
     Sub CloseAll(<System.Runtime.InteropServices.[In]()> Optional ByVal UnreferencedOnly As Boolean = False)
 End Interface
 
-<System.Runtime.InteropServices.ComImport()> _
-<System.Runtime.InteropServices.GuidAttribute("29F0D463-C114-11D2-B77F-0060B0F159EF")> _
-<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
-<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
-Public Interface PartDocument
-End Interface
-
-<System.Runtime.InteropServices.ComImport()> _
-<System.Runtime.InteropServices.GuidAttribute("29F0D467-C114-11D2-B77F-0060B0F159EF")> _
-<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
-<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
-Public Interface DrawingDocument
-End Interface
-
 ''' <summary>
 ''' Occurrences are read through ComponentDefinition, so no member is declared here.
 ''' </summary>

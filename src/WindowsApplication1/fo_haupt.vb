@@ -7,8 +7,6 @@ Public Class fo_haupt
 
     Dim oInventorApp As Inventor.Application                'Aktive Inventor Instanz oder starten
     Dim oIVAssembly As Inventor.AssemblyDocument            'Is der Dokument Object für die .IAM Kopieraktion bgTreeRename
-    Dim oIVDraw As Inventor.DrawingDocument                 'Is der Dokument Object für die .IDW Kopieraktion bgTreeRename
-    Dim oIVPart As Inventor.PartDocument                    'Is der Dokument Object für die .IPT Kopieraktion bgTreeRename
     Dim oIVDoc As Inventor.Document                         'Is der Dokument Object für die Ein Datei Kopieraktion
     ''' <summary>
     ''' Next number for #iamnr, also used for drawings. Reset from tb_iamstartnumber on every run.
@@ -27,9 +25,6 @@ Public Class fo_haupt
     ''' cleared but not shrunk after each run.
     ''' </summary>
     Public zieldateien() As String                          'Quelldatei#Kopiezieldatei
-    Dim vergebenenr_ipt As String                           'variable die temporär Vergebene ipt Nummern aufnimmt
-    Public Debug_var As String = Nothing
-    Public Debug_var2 As String = Nothing
     Public temp_tb_quellpfad As String
     Public startquellpfad As String
     Dim anwinfo As String = "STCOPY V1.1.0.24"
@@ -296,7 +291,7 @@ Public Class fo_haupt
 
         Dim zieldateiname As String = Nothing
         Dim stellennummer As String = ""
-        Select Case iptiamidw.ToLower
+        Select Case iptiamidw
             Case ".iam"
                 stellennummer = iam_nummer.ToString
                 If cb_nummern_x_stellig.Checked = True Then
@@ -316,7 +311,7 @@ Public Class fo_haupt
                         stellennummer = "0" & stellennummer
                     Loop
                 End If
-                zieldateiname = tb_iptnumber.Text.Replace("#iptnr", stellennummer.ToString)
+                zieldateiname = tb_iptnumber.Text.Replace("#iptnr", stellennummer)
                 ipt_nummer = ipt_nummer + 1
             Case ".idw"
                 stellennummer = iam_nummer.ToString
@@ -328,7 +323,7 @@ Public Class fo_haupt
                 End If
 
 
-                zieldateiname = tb_iamnumber.Text.Replace("#iamnr", stellennummer.ToString)
+                zieldateiname = tb_iamnumber.Text.Replace("#iamnr", stellennummer)
                 iam_nummer = iam_nummer + 1
 
         End Select
@@ -724,7 +719,7 @@ Public Class fo_haupt
                         End If
                     End If
 
-                    protokoll = protokoll & "ADDFILETOSAVE Quelldatei: " & RefDoc.FullFileName & " Zieldatei: " & currentDocPathOriginal.ToString & vbNewLine & vbNewLine
+                    protokoll = protokoll & "ADDFILETOSAVE Quelldatei: " & RefDoc.FullFileName & " Zieldatei: " & currentDocPathOriginal & vbNewLine & vbNewLine
                     oSaveAs.AddFileToSave(RefDoc, currentDocPathOriginal)                   'Referenzierte Dateien hinzufügen
 
                     ReDim Preserve zieldateien(i_zieldateien + 1)
@@ -1304,13 +1299,6 @@ Public Class fo_haupt
         
         Dim returnvalue As String = "1"
 
-        Dim kommandozeile_aktiv As Boolean = False
-        Dim argumenttext As String = Nothing
-        Dim I As Integer
-        For I = 0 To argumente.Length - 1
-            argumenttext = argumenttext & argumente(I) & vbNewLine
-        Next
-
         ' Command-line layout after the program path: 1 mode ("1" single file, otherwise folder),
         ' 2 source, 3 target, 4 replace flag, 5 number generator, 6 ipt template, 7 iam template,
         ' 8 ipt start, 9 iam start, 10 main drawing, 11 tree rename, 12 clean, 13 append
@@ -1318,11 +1306,6 @@ Public Class fo_haupt
         ' values throw.
         If argumente.Length <> 1 Then
             tsslbl_modus.Text = "auto"
-            argumenttext = Nothing
-            For Each Argument In argumente
-                argumenttext = argumenttext & Argument & vbNewLine
-            Next
-            kommandozeile_aktiv = True
             If argumente(1) = "1" Then
                 rb_onlyivfile.Checked = True
             Else
@@ -1336,10 +1319,9 @@ Public Class fo_haupt
                 cb_namenersetzen.Checked = False
             End If
             If argumente(5) = "true" Then
-                ' Index 1 is tp_nummerngenerator, the second page added to tc_umbenennen.
-                tc_umbenennen.SelectedIndex = 1
+                tc_umbenennen.SelectedTab = tp_nummerngenerator
             Else
-                tc_umbenennen.SelectedIndex = 0
+                tc_umbenennen.SelectedTab = tp_suchenersetzen
             End If
 
             tb_iptnumber.Text = argumente(6)
@@ -1480,22 +1462,15 @@ Public Class fo_haupt
                 Dim speichercounter As Integer = 0
                 ReDim speicherarray(speichercounter)
                 speicherarray(speichercounter) = Nothing
-                Dim NewFullFileNAME As String = Nothing
                 Dim NewBaseFileName As String = Nothing
                 Dim foundfile_in_invarray As Boolean = True
 
-                Dim oFileManager As Inventor.FileManager
                 Dim oAssemblyDef As Inventor.ComponentDefinition
 
                 tsslbl_status.Text = modus & " " & Datei.Name
 
-                oFileManager = oInventorApp.FileManager
-
                 Dim oOpenOptions As Inventor.NameValueMap
                 oOpenOptions = oInventorApp.TransientObjects.CreateNameValueMap
-
-                Dim EnvironmentName As String = Nothing
-                Dim Designname As String = Nothing
 
                 Try
                     ' Opens with these representations first. If that fails or returns Nothing, a
