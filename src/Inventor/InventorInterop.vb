@@ -31,9 +31,6 @@ Public Interface Application
     <DispId(50331961)> _
     ReadOnly Property TransientObjects() As <MarshalAs(UnmanagedType.Interface)> TransientObjects
 
-    <DispId(50331982)> _
-    ReadOnly Property FileManager() As <MarshalAs(UnmanagedType.Interface)> FileManager
-
     <DispId(50332002)> _
     ReadOnly Property DesignProjectManager() As <MarshalAs(UnmanagedType.Interface)> DesignProjectManager
 
@@ -371,13 +368,6 @@ Public Interface FileLocations
 
     <System.Runtime.InteropServices.DispId(50339599)> _
     Property FileLocationsFile() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
-End Interface
-
-<System.Runtime.InteropServices.ComImport()> _
-<System.Runtime.InteropServices.GuidAttribute("B00506C6-BEB7-47F6-8B1B-A5CB5DCD09B3")> _
-<System.Runtime.InteropServices.TypeIdentifierAttribute()> _
-<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)> _
-Public Interface FileManager
 End Interface
 
 <System.Runtime.InteropServices.ComImport()> _

@@ -6,7 +6,7 @@ Namespace Inventor
 
 <System.Runtime.InteropServices.ProgId("Inventor.Application")> _
 Public Class StandInApplication
-    Implements Application, Documents, FileLocations, TransientObjects, FileManager, DesignProjectManager, DesignProject
+    Implements Application, Documents, FileLocations, TransientObjects, DesignProjectManager, DesignProject
 
     Private ReadOnly docs As New Dictionary(Of String, StandInDocument)(StringComparer.OrdinalIgnoreCase)
 
@@ -57,12 +57,6 @@ Public Class StandInApplication
     End Property
 
     Public ReadOnly Property TransientObjects() As TransientObjects Implements Application.TransientObjects
-        Get
-            Return Me
-        End Get
-    End Property
-
-    Public ReadOnly Property FileManager() As FileManager Implements Application.FileManager
         Get
             Return Me
         End Get
