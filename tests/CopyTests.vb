@@ -72,7 +72,7 @@ Public Class CopyTests
     Public Sub NumberGeneratorNumbersFilesAndWarnsOfOverlap()
         Dim root As String = NewProject()
         Using form As fo_haupt = MainForm()
-            form.tc_umbenennen.SelectedIndex = 1
+            form.tc_umbenennen.SelectedTab = form.tp_nummerngenerator
             form.tb_iamnumber.Text = "BG-#iamnr"
             form.tb_iptnumber.Text = "T-#iptnr"
             form.tb_iptstartnumber.Text = "7"
@@ -85,7 +85,7 @@ Public Class CopyTests
 
         root = NewProject()
         Using form As fo_haupt = MainForm()
-            form.tc_umbenennen.SelectedIndex = 1
+            form.tc_umbenennen.SelectedTab = form.tp_nummerngenerator
             Dim texts As List(Of String) = Copy(form, root, "/proj/A.iam")
             Assert.Equal("Die Umbenennregel im Nummerngenerator würde überschneidende Nummernkreise produzieren. Bitte die Regel korrigieren.", texts(0))
             Assert.Equal({"/out/P1/01.iam", "/out/P1/01.ipt", "/out/P1/P1.ipj", "/out/P1/norm/02.ipt", "/out/P1/stcopy.log"}, Copies(root))
@@ -119,7 +119,7 @@ Public Class CopyTests
     Public Sub FolderCopiesDrawingsMainFirstIamsOrAllFilesEachSourceOnce()
         Dim root As String = NewProject()
         Using form As fo_haupt = MainForm()
-            form.tc_umbenennen.SelectedIndex = 1
+            form.tc_umbenennen.SelectedTab = form.tp_nummerngenerator
             form.tb_iamnumber.Text = "BG-#iamnr"
             form.tb_iptnumber.Text = "T-#iptnr"
             form.cb_firstdraw.Text = "B"
